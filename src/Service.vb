@@ -17,6 +17,8 @@ Public Class Service
         ' This is only the default endpoint. Callers may set Url to another address before
         ' making calls.
         Me.Url = "http://service.codelibrary.example/vault.asmx"
+        ' The SCRIPTVAULT_URL setting, when set, points the client at another service.
+        If Environment.GetEnvironmentVariable("SCRIPTVAULT_URL") <> "" Then Me.Url = Environment.GetEnvironmentVariable("SCRIPTVAULT_URL")
     End Sub
 
     ''' <summary>
