@@ -49,6 +49,13 @@ Public Class frmOptions
     End Sub
 
     Private Sub btnAddToPS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddToPS.Click
+        'each subkey of the editor's key is an installed edition/version; add this client to its Tools Nexus
+        Dim keyEditor As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\PrimalScript")
+        If keyEditor IsNot Nothing Then
+            For Each strEdition As String In keyEditor.GetSubKeyNames()
+                Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\PrimalScript\" & strEdition & "\Tools Nexus\ScriptVault").SetValue("", Application.ExecutablePath)
+            Next
+        End If
         MsgBox("Added ScriptVault client to the Tools Nexus in PrimalScript. You will need to restart PrimalScript, if it is running, for this change to take effect. If you later install a different edition or major version of PrimalScript, you may need to click this button again to add the ScriptVault client to the new installation.", MsgBoxStyle.Information, "Added to PrimalScript")
     End Sub
 End Class
