@@ -416,7 +416,7 @@ Public Class frmMain
 
 #Region " Download Dialog "
 
-    Private Sub DownloadWarning()
+    Friend Shared Sub DownloadWarning()
 
         Dim bitShowWarning As Integer
         bitShowWarning = GetSetting("ScriptVault Client", "Options", "DownloadWarning", 0)
@@ -431,9 +431,9 @@ Public Class frmMain
             strMessage += "Do you want to continue displaying this warning for future downloads?"
 
             If MsgBox(strMessage, MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation, "Download warning") = MsgBoxResult.No Then
-                SaveSetting("ScriptVault Client", "Options", "DownloadWarning", "0")
-            Else
                 SaveSetting("ScriptVault Client", "Options", "DownloadWarning", "1")
+            Else
+                SaveSetting("ScriptVault Client", "Options", "DownloadWarning", "0")
             End If
 
         End If

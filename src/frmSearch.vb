@@ -21,7 +21,7 @@ Partial Public Class frmSearch
 
     Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
         'Make sure the user has atleast selected one language/technology
-        If Me.lstLanguages.SelectedItems.Count = 0 Then
+        If Me.lstLanguages.CheckedItems.Count = 0 Then
             MsgBox("Without any languages or technologies selected, no results will be returned.")
             Exit Sub
         End If
@@ -37,9 +37,9 @@ Partial Public Class frmSearch
         If Me.txtKeywords.Text <> "" Then _
             strSQL += "FREETEXT(itmXML, '" & Me.txtKeywords.Text.Replace("'", "''") & "') AND "
 
-        If Me.lstCategories.SelectedItems.Count <> 0 Then
+        If Me.lstCategories.CheckedItems.Count <> 0 Then
             strSQL += "("
-            For Each strCategory As String In Me.lstCategories.SelectedItems
+            For Each strCategory As String In Me.lstCategories.CheckedItems
                 strSQL += "CONTAINS(itmXML, '" & Chr(34) & "<category>" & strCategory & "</category>" & Chr(34) & "') OR "
             Next
             strSQL = strSQL.Substring(0, strSQL.Length - 3)
@@ -47,7 +47,7 @@ Partial Public Class frmSearch
         End If
 
         strSQL += "("
-        For Each strLanguage In Me.lstLanguages.SelectedItems
+        For Each strLanguage In Me.lstLanguages.CheckedItems
             strSQL += "CONTAINS(itmXML, '" & Chr(34) & "<language>" & strLanguage & "</language>" & Chr(34) & "') OR "
         Next
         strSQL = strSQL.Substring(0, strSQL.Length - 3)
@@ -108,6 +108,7 @@ Partial Public Class frmSearch
     End Sub
 
     Private Sub btnDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownload.Click
+        frmMain.DownloadWarning()
         Me.dlgSave.FileName = Me.btnDownload.Tag & ".zip"
 
         If Me.dlgSave.ShowDialog() = DialogResult.OK Then
