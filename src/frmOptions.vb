@@ -44,7 +44,7 @@ Public Class frmOptions
         ' Must use the same app, section and key names that Load reads.
         SaveSetting("ScriptVault Client", "Options", "KeepInTray", i.ToString)
 
-        Me.Hide()
+        Me.Close()
 
     End Sub
 
