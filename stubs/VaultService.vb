@@ -15,7 +15,7 @@ Module VaultService
 
     Dim db As SqliteConnection
     Dim newestVersion As New Version(1, 0, 0)
-    Dim downloadURL As String = "http://www.scriptlibrary.example/download"
+    Dim downloadURL As String = "http://download.scriptlibrary.example/ScriptVault.zip"
 
     Sub Main(ByVal args As String())
         If args.Length > 2 Then newestVersion = Version.Parse(args(2))
