@@ -12,6 +12,7 @@ Imports System.Threading
 Friend Class Driver
     Private ReadOnly steps As New Queue(Of Tuple(Of String, Func(Of Form, Boolean), Action(Of Form)))
     Private ReadOnly errors As New List(Of Exception)
+    Private ReadOnly touched As New List(Of Form)
     Friend ReadOnly Boxes As New List(Of String)
     ''' <summary>Set in a child process: steps taken and boxes seen are printed for the parent.</summary>
     Friend Shared Echo As Boolean
@@ -47,6 +48,8 @@ Friend Class Driver
                 errors.Add(ex)
             End Try
             timer.Dispose()
+            ' The program leaves its dialogs to the finalizer, where Mono's Form fails on the disposed main window.
+            touched.ForEach(Sub(f) f.Dispose())
         End Sub)
         Dim onError As ThreadExceptionEventHandler = Sub(s, e) errors.Add(e.Exception)
         AddHandler Application.ThreadException, onError
@@ -70,6 +73,7 @@ Friend Class Driver
             Function(f) f.Visible AndAlso If(stepName = "", f.GetType().Name = "MessageBoxForm", f.Name = stepName OrElse f.Text = stepName) AndAlso steps.Peek().Item2(f))
         If target Is Nothing Then Return
         Dim action As Action(Of Form) = steps.Dequeue().Item3
+        If Not TypeOf target Is frmMain Then touched.Add(target)
         If Echo Then Console.WriteLine("step " & stepName)
         target.BeginInvoke(New MethodInvoker(Sub()
             Try
