@@ -1,4 +1,4 @@
-''' <summary>Jobs that end the program with End: each runs in a child process.</summary>
+''' <summary>Jobs with a branch that ends the program with End: that branch runs in a child process.</summary>
 Public Class EndTests
 
     <Fact>
