@@ -21,8 +21,9 @@ Module VaultService
         If args.Length > 2 Then newestVersion = Version.Parse(args(2))
         If args.Length > 3 Then downloadURL = args(3)
 
-        Dim isNew As Boolean = Not IO.File.Exists(IO.Path.Combine(args(1), "vault.db"))
-        db = New SqliteConnection("Data Source=" & IO.Path.Combine(args(1), "vault.db"))
+        Dim strFile As String = IO.Path.Combine(args(1), "vault.db")
+        Dim isNew As Boolean = Not IO.File.Exists(strFile)
+        db = New SqliteConnection("Data Source=" & strFile)
         db.Open()
         If isNew Then
             Execute("CREATE TABLE Items (itmID INTEGER PRIMARY KEY AUTOINCREMENT, itmXML TEXT NOT NULL, itmDate TEXT NOT NULL, itmZIP BLOB)")
