@@ -17,8 +17,7 @@ Public Class EndTests
     Public Sub Agreement_IDoNotAgreeEnds()
         Dim output As String = RunChild("EndTests.DisagreeChild")
         Assert.Contains("step frmEULA", output)
-        Assert.DoesNotContain("returned", output)
-        Assert.Contains("ended", output)
+        AssertEnded(output)
     End Sub
 
     Public Shared Sub DisagreeChild()
@@ -47,9 +46,8 @@ Public Class EndTests
         Dim output As String = RunChild("EndTests.UpgradeChild", Browser(address, log))
         Assert.Contains("box Newer Version:", output)
         Assert.Contains("box Downloading: Simply delete the old version", output)
-        Assert.DoesNotContain("returned", output)
-        Assert.Contains("ended", output)
-        Assert.Equal(opened, IO.File.Exists(log))
+        AssertEnded(output)
+        Assert.Equal(opened, BrowserNoted(log) <> "")
     End Sub
 
     Public Shared Sub UpgradeChild()

@@ -149,6 +149,12 @@ Module Program
         Return output
     End Function
 
+    ''' <summary>The child's program ended through End, not by returning.</summary>
+    Friend Sub AssertEnded(ByVal output As String)
+        Assert.DoesNotContain("returned", output)
+        Assert.Contains("ended", output)
+    End Sub
+
     ''' <summary>
     ''' Stands in for the browser. Mono opens an address by running the program of that name found on
     ''' PATH, so this writes such a program, which notes the address it was started for, in a new
@@ -161,5 +167,14 @@ Module Program
         File.WriteAllText(program, "#!/bin/sh" & vbLf & "echo """ & address & """ >> """ & log & """" & vbLf)
         Process.Start("chmod", "+x """ & program & """").WaitForExit()
         Return folder
+    End Function
+
+    ''' <summary>What the browser stand-in noted, waiting up to 5 s for it; "" when it was not started.</summary>
+    Friend Function BrowserNoted(ByVal log As String) As String
+        For i As Integer = 1 To 50
+            If File.Exists(log) Then Return File.ReadAllText(log)
+            Thread.Sleep(100)
+        Next
+        Return ""
     End Function
 End Module

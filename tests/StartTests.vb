@@ -21,8 +21,7 @@ Public Class StartTests
     Public Sub NoService_SaysCantConnectAndEnds()
         Dim output As String = RunChild("StartTests.NoServiceChild")
         Assert.Contains("box Can't connect: Unable to connect", output)
-        Assert.DoesNotContain("returned", output)
-        Assert.Contains("ended", output)
+        AssertEnded(output)
     End Sub
 
     Public Shared Sub NoServiceChild()
@@ -41,11 +40,7 @@ Public Class StartTests
                     .Invoke(main.lnkSA, {New LinkLabelLinkClickedEventArgs(main.lnkSA.Links(0))})
                 main.Close()
             End Sub).Run(AddressOf frmMain.Main)
-            For i As Integer = 1 To 50
-                If IO.File.Exists(log) Then Exit For
-                Threading.Thread.Sleep(100)
-            Next
-            Assert.Equal("http://www.scriptlibrary.example", IO.File.ReadAllText(log).Trim())
+            Assert.Equal("http://www.scriptlibrary.example", BrowserNoted(log).Trim())
         End Using
     End Sub
 
