@@ -195,31 +195,38 @@ Public Class frmMain
     'Automatically check for updates every ten minutes
     Private Sub tmrCheckLatest_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrCheckLatest.Tick
 
-        'Get new ad
-        GetBanner()
+        Try
 
-        'Get latest ID known to the system
-        Dim intLastID As Integer
-        ' GetSetting returns a String that is converted implicitly to Integer. A non-numeric value
-        ' stored here would throw.
-        intLastID = GetSetting("ScriptVault Client", "Options", "LastID", "0")
+            'Get new ad
+            GetBanner()
 
-        'Get the system's latest ID
-        Dim intNewestID As Integer
-        ' This tick runs every 600000 ms (10 minutes). An exception from GetBanner or this call is
-        ' not handled here.
-        intNewestID = objWebService.GetNewestScriptID
+            'Get latest ID known to the system
+            Dim intLastID As Integer
+            ' GetSetting returns a String that is converted implicitly to Integer. A non-numeric value
+            ' stored here would throw.
+            intLastID = GetSetting("ScriptVault Client", "Options", "LastID", "0")
 
-        'If the new ID is greater than the last one known, show alert
-        If intNewestID > intLastID Then
+            'Get the system's latest ID
+            Dim intNewestID As Integer
+            ' This tick runs every 600000 ms (10 minutes).
+            intNewestID = objWebService.GetNewestScriptID
 
-            'Show new scripts alert
-            SaveSetting("ScriptVault Client", "Options", "LastID", intNewestID.ToString)
-            ' LastID is saved before the alert, so the previous ID is passed along for the alert
-            ' to list scripts newer than it.
-            ShowAlert(intLastID)
+            'If the new ID is greater than the last one known, show alert
+            If intNewestID > intLastID Then
 
-        End If
+                'Show new scripts alert
+                SaveSetting("ScriptVault Client", "Options", "LastID", intNewestID.ToString)
+                ' LastID is saved before the alert, so the previous ID is passed along for the alert
+                ' to list scripts newer than it.
+                ShowAlert(intLastID)
+
+            End If
+
+        Catch ex As Exception
+
+            'The Web service can't be reached right now; the next tick tries again.
+
+        End Try
 
     End Sub
 

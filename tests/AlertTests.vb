@@ -37,4 +37,21 @@ Public Class AlertTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ServiceGoneWhileInTheTray_CheckingCarriesOn()
+        Dim stub As New VaultStub
+        SaveSetting("ScriptVault Client", "Options", "EULA", "1")
+        SaveSetting("ScriptVault Client", "Options", "KeepInTray", "1")
+        Dim ticks As Integer
+        Call New Driver().Main(Sub(main)
+                stub.Dispose()
+                AddHandler main.tmrCheckLatest.Tick, Sub() ticks += 1
+                main.tmrCheckLatest.Interval = 100
+            End Sub) _
+            .Main(Sub(main)
+                main.tmrCheckLatest.Enabled = False
+                main.Close()
+            End Sub, Function(main) ticks > 1).Run(AddressOf frmMain.Main)
+    End Sub
+
 End Class
