@@ -314,27 +314,26 @@ Public Class frmMain
 
             Dim strNewPost As String
             strNewPost = "<vaultitem>" & vbCrLf
-            ' CDATA keeps markup characters in user text from breaking the XML. LoadXml below
-            ' still throws if any text contains "]]>".
-            strNewPost += " <title><![CDATA[" & frmSubmit.txtTitle.Text & "]]></title>" & vbCrLf
-            strNewPost += " <shortdesc><![CDATA[" & frmSubmit.txtShortDesc.Text & "]]></shortdesc>" & vbCrLf
-            strNewPost += " <longdesc><![CDATA[" & frmSubmit.txtLongDesc.Text & "]]></longdesc>" & vbCrLf
-            strNewPost += " <authorname><![CDATA[" & frmSubmit.txtAuthorName.Text & "]]></authorname>" & vbCrLf
-            strNewPost += " <authoremail><![CDATA[" & frmSubmit.txtEmail.Text & "]]></authoremail>" & vbCrLf
-            strNewPost += " <username><![CDATA[" & frmSubmit.txtUserName.Text & "]]></username>" & vbCrLf
+            ' CDATA keeps markup characters in user text from breaking the XML; a "]]>" in the text
+            ' is split across two CDATA sections.
+            strNewPost += " <title><![CDATA[" & frmSubmit.txtTitle.Text.Replace("]]>", "]]]]><![CDATA[>") & "]]></title>" & vbCrLf
+            strNewPost += " <shortdesc><![CDATA[" & frmSubmit.txtShortDesc.Text.Replace("]]>", "]]]]><![CDATA[>") & "]]></shortdesc>" & vbCrLf
+            strNewPost += " <longdesc><![CDATA[" & frmSubmit.txtLongDesc.Text.Replace("]]>", "]]]]><![CDATA[>") & "]]></longdesc>" & vbCrLf
+            strNewPost += " <authorname><![CDATA[" & frmSubmit.txtAuthorName.Text.Replace("]]>", "]]]]><![CDATA[>") & "]]></authorname>" & vbCrLf
+            strNewPost += " <authoremail><![CDATA[" & frmSubmit.txtEmail.Text.Replace("]]>", "]]]]><![CDATA[>") & "]]></authoremail>" & vbCrLf
+            strNewPost += " <username><![CDATA[" & frmSubmit.txtUserName.Text.Replace("]]>", "]]]]><![CDATA[>") & "]]></username>" & vbCrLf
 
             Dim strSelectedText As String
             strNewPost += " <languages>" & vbCrLf
             For Each strSelectedText In frmSubmit.lstLanguages.SelectedItems
-                ' Language and category names are written without CDATA or escaping, so a name
-                ' holding "<" or "&" makes LoadXml throw.
-                strNewPost += "  <language>" & strSelectedText & "</language>" & vbCrLf
+                ' Language and category names are written without CDATA, so they are escaped.
+                strNewPost += "  <language>" & System.Security.SecurityElement.Escape(strSelectedText) & "</language>" & vbCrLf
             Next
             strNewPost += " </languages>" & vbCrLf
 
             strNewPost += " <categories>" & vbCrLf
             For Each strSelectedText In frmSubmit.lstCategories.SelectedItems
-                strNewPost += "  <category>" & strSelectedText & "</category>" & vbCrLf
+                strNewPost += "  <category>" & System.Security.SecurityElement.Escape(strSelectedText) & "</category>" & vbCrLf
             Next
             strNewPost += " </categories>" & vbCrLf
 
@@ -355,28 +354,28 @@ Public Class frmMain
             End Try
 
             'Create streams for file transfer
-            Dim fsZIPFile As New IO.FileStream(frmSubmit.txtZIPFile.Text, IO.FileMode.Open, IO.FileAccess.Read)
-
-            'Find out how many bytes in file
-            Dim intBytes As Integer
-            ' FileStream.Length is a Long narrowed to Integer, so a file over Integer.MaxValue
-            ' bytes overflows here.
-            intBytes = fsZIPFile.Length
-
-            'Create a buffer for the ZIP file
             Dim bufferRead As Byte()
-            ' ReDim takes an upper bound, so intBytes - 1 gives exactly intBytes elements. An
-            ' empty file gives an empty array.
-            ReDim bufferRead(intBytes - 1)
-
-            'Read the entire file into the buffer
-            fsZIPFile.Read(bufferRead, 0, intBytes)
-
-            'Close the file
-            fsZIPFile.Close()
-
-            'Transfer that buffer
             Try
+                Using fsZIPFile As New IO.FileStream(frmSubmit.txtZIPFile.Text, IO.FileMode.Open, IO.FileAccess.Read)
+
+                    'Find out how many bytes in file
+                    Dim intBytes As Integer
+                    ' FileStream.Length is a Long narrowed to Integer, so a file over Integer.MaxValue
+                    ' bytes overflows here.
+                    intBytes = fsZIPFile.Length
+
+                    'Create a buffer for the ZIP file
+                    ' ReDim takes an upper bound, so intBytes - 1 gives exactly intBytes elements. An
+                    ' empty file gives an empty array.
+                    ReDim bufferRead(intBytes - 1)
+
+                    'Read the entire file into the buffer
+                    fsZIPFile.Read(bufferRead, 0, intBytes)
+
+                    'Close the file
+                End Using
+
+                'Transfer that buffer
                 objWebService.UploadZIPFile(intNewID, bufferRead)
             Catch ex As Exception
                 MsgBox("A problem occured uploading the ZIP file (the entry was submitted; please e-mail the ZIP file to support@scriptlibrary.example):" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Submission failed.")

@@ -1,7 +1,7 @@
 Public Class SubmitTests
 
-    Private Shared Sub Fill(ByVal submit As frmSubmit, ByVal zip As String)
-        submit.txtTitle.Text = "Disk report"
+    Private Shared Sub Fill(ByVal submit As frmSubmit, ByVal zip As String, Optional ByVal title As String = "Disk report")
+        submit.txtTitle.Text = title
         submit.txtShortDesc.Text = "Lists free space"
         submit.txtLongDesc.Text = "Lists free space on <every> drive & share"
         submit.txtAuthorName.Text = "Ann Author"
@@ -34,6 +34,26 @@ Public Class SubmitTests
             Assert.Equal({"VBScript", "Perl"}, item.SelectNodes("//language").Cast(Of Xml.XmlNode)().Select(Function(n) n.InnerText))
             Assert.Equal("Files and Folders", item.SelectSingleNode("//category").InnerText)
             Assert.Equal({80, 75, 5, 6, 0, 1, 2}, service.GetItemZIPFile(id))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Submit_MarkupInTheTitleAndACategoryAndNoZIPFile_StoresTheItemAndSaysTheUploadFailed()
+        Using stub As New VaultStub
+            SaveSetting("ScriptVault Client", "Options", "EULA", "1")
+            Dim driver As New Driver
+            driver.Main(Sub(main) main.btnSubmit.PerformClick()) _
+                .On("frmSubmit", Sub(f)
+                    CType(f, frmSubmit).lstCategories.SelectedIndex = CType(f, frmSubmit).lstCategories.Items.Add("Tips & <Tricks>")
+                    Fill(CType(f, frmSubmit), "", "If a(b(0)) > 1 Then ']]>")
+                End Sub).Box("OK").Box("OK") _
+                .Main(Sub(main) main.Close()).Run(AddressOf frmMain.Main)
+            Assert.StartsWith("Submission failed.: A problem occured uploading the ZIP file (the entry was submitted;", driver.Boxes(0))
+            Assert.StartsWith("Completed!:", driver.Boxes(1))
+
+            Dim item As Xml.XmlNode = New Service().GetItem(1)
+            Assert.Equal("If a(b(0)) > 1 Then ']]>", item.SelectSingleNode("//title").InnerText)
+            Assert.Equal({"Files and Folders", "Tips & <Tricks>"}, item.SelectNodes("//category").Cast(Of Xml.XmlNode)().Select(Function(n) n.InnerText))
         End Using
     End Sub
 
