@@ -172,10 +172,10 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
 
-        'If we're keeping this in the tray, do so
-        If tmrCheckLatest.Enabled = True Then
+        'If we're keeping this in the tray, do so (but let Windows log off or shut down)
+        If tmrCheckLatest.Enabled = True AndAlso e.CloseReason <> CloseReason.WindowsShutDown Then
 
             ' Minimized with no taskbar button, the form is reachable only through the tray icon.
             Me.WindowState = FormWindowState.Minimized
