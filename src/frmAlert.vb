@@ -59,5 +59,6 @@ Public Class frmAlert
         Next
 
         frmResults.ShowDialog()
+        frmResults.Dispose()
     End Sub
 End Class

@@ -124,6 +124,7 @@ Public Class frmMain
         ' GDI+ reads from the stream while the Bitmap is in use, so the MemoryStream must stay
         ' open for the image's lifetime.
         Dim bitmap As New Bitmap(ms)
+        If imgBanner.Image IsNot Nothing Then imgBanner.Image.Dispose()
         imgBanner.Image = bitmap
 
     End Sub

@@ -115,9 +115,9 @@ Partial Public Class frmSearch
             Dim strFileName As String = Me.dlgSave.FileName
             Dim bytBuffer As Byte() = objWebService.GetItemZIPFile(Me.btnDownload.Tag)
 
-            Dim objStream As New IO.FileStream(strFileName, IO.FileMode.Create, IO.FileAccess.ReadWrite)
-            objStream.Write(bytBuffer, 0, bytBuffer.Length)
-            objStream.Close()
+            Using objStream As New IO.FileStream(strFileName, IO.FileMode.Create, IO.FileAccess.ReadWrite)
+                objStream.Write(bytBuffer, 0, bytBuffer.Length)
+            End Using
         End If
     End Sub
 End Class
