@@ -14,17 +14,23 @@ Public Class SubmitTests
         submit.btnOK.PerformClick()
     End Sub
 
+    ''' <summary>Submits through frmSubmit, made ready by fill, answering the given number of message boxes with OK; returns what they said.</summary>
+    Private Shared Function Submit(ByVal fill As Action(Of frmSubmit), ByVal boxes As Integer) As List(Of String)
+        SaveSetting("ScriptVault Client", "Options", "EULA", "1")
+        Dim driver As Driver = New Driver().Main(Sub(main) main.btnSubmit.PerformClick()).On("frmSubmit", Sub(f) fill(CType(f, frmSubmit)))
+        For i As Integer = 1 To boxes
+            driver.Box("OK")
+        Next
+        driver.Main(Sub(main) main.Close()).Run(AddressOf frmMain.Main)
+        Return driver.Boxes
+    End Function
+
     <Fact>
     Public Sub Submit_StoresTheItemAndUploadsTheZIPFile()
         Using stub As New VaultStub
-            SaveSetting("ScriptVault Client", "Options", "EULA", "1")
             Dim zip As String = IO.Path.Combine(VaultStub.NewFolder(), "disk.zip")
             IO.File.WriteAllBytes(zip, {80, 75, 5, 6, 0, 1, 2})
-            Dim driver As New Driver
-            driver.Main(Sub(main) main.btnSubmit.PerformClick()) _
-                .On("frmSubmit", Sub(f) Fill(CType(f, frmSubmit), zip)).Box("OK") _
-                .Main(Sub(main) main.Close()).Run(AddressOf frmMain.Main)
-            Assert.Equal({"Completed!: Thank you for submitting your script to the ScriptVault!"}, driver.Boxes)
+            Assert.Equal({"Completed!: Thank you for submitting your script to the ScriptVault!"}, Submit(Sub(submit) Fill(submit, zip), 1))
 
             Dim service As New Service
             Dim id As Integer = service.GetNewestScriptID()
@@ -40,16 +46,12 @@ Public Class SubmitTests
     <Fact>
     Public Sub Submit_MarkupInTheTitleAndACategoryAndNoZIPFile_StoresTheItemAndSaysTheUploadFailed()
         Using stub As New VaultStub
-            SaveSetting("ScriptVault Client", "Options", "EULA", "1")
-            Dim driver As New Driver
-            driver.Main(Sub(main) main.btnSubmit.PerformClick()) _
-                .On("frmSubmit", Sub(f)
-                    CType(f, frmSubmit).lstCategories.SelectedIndex = CType(f, frmSubmit).lstCategories.Items.Add("Tips & <Tricks>")
-                    Fill(CType(f, frmSubmit), "", "If a(b(0)) > 1 Then ']]>")
-                End Sub).Box("OK").Box("OK") _
-                .Main(Sub(main) main.Close()).Run(AddressOf frmMain.Main)
-            Assert.StartsWith("Submission failed.: A problem occured uploading the ZIP file (the entry was submitted;", driver.Boxes(0))
-            Assert.StartsWith("Completed!:", driver.Boxes(1))
+            Dim boxes As List(Of String) = Submit(Sub(submit)
+                    submit.lstCategories.SelectedIndex = submit.lstCategories.Items.Add("Tips & <Tricks>")
+                    Fill(submit, "", "If a(b(0)) > 1 Then ']]>")
+                End Sub, 2)
+            Assert.StartsWith("Submission failed.: A problem occured uploading the ZIP file (the entry was submitted;", boxes(0))
+            Assert.StartsWith("Completed!:", boxes(1))
 
             Dim item As Xml.XmlNode = New Service().GetItem(1)
             Assert.Equal("If a(b(0)) > 1 Then ']]>", item.SelectSingleNode("//title").InnerText)
@@ -60,16 +62,12 @@ Public Class SubmitTests
     <Fact>
     Public Sub Submit_RefusedByTheService_SaysSubmissionFailed()
         Dim stub As New VaultStub
-        SaveSetting("ScriptVault Client", "Options", "EULA", "1")
-        Dim driver As New Driver
-        driver.Main(Sub(main) main.btnSubmit.PerformClick()) _
-            .On("frmSubmit", Sub(f)
+        Dim boxes As List(Of String) = Submit(Sub(submit)
                 stub.Dispose()
-                Fill(CType(f, frmSubmit), "unused.zip")
-            End Sub).Box("OK") _
-            .Main(Sub(main) main.Close()).Run(AddressOf frmMain.Main)
-        Assert.Single(driver.Boxes)
-        Assert.StartsWith("Submission failed.: A problem occured, and the script was not submitted:", driver.Boxes(0))
+                Fill(submit, "unused.zip")
+            End Sub, 1)
+        Assert.Single(boxes)
+        Assert.StartsWith("Submission failed.: A problem occured, and the script was not submitted:", boxes(0))
     End Sub
 
 End Class
