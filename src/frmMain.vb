@@ -104,13 +104,9 @@ Public Class frmMain
 
             Dim frmEULA As New frmEULA
 
-            Dim intResult As Integer
-            intResult = frmEULA.ShowDialog
-
-            ' ShowDialog returns a DialogResult, and 1 is OK. Any other result ends the
-            ' application. EULA is already saved as "1" above, so a later run skips this dialog
-            ' whatever was chosen here.
-            If intResult <> 1 Then End
+            ' Any result but OK ends the application. EULA is already saved as "1" above, so a
+            ' later run skips this dialog whatever was chosen here.
+            If frmEULA.ShowDialog <> DialogResult.OK Then End
 
         End If
 
@@ -294,7 +290,6 @@ Public Class frmMain
 
         'Display the form
         Dim strCategory As String
-        Dim result As Integer
 
         'First, update our categories
         Dim categories() As String = objWebService.GetCategories
@@ -308,10 +303,8 @@ Public Class frmMain
             If strCategory <> "" Then frmSubmit.lstCategories.Items.Add(strCategory)
         Next
 
-        result = frmSubmit.ShowDialog
-
         'The user actually clicked OK on the submission screen
-        If result = 1 Then
+        If frmSubmit.ShowDialog = DialogResult.OK Then
 
             Dim strNewPost As String
             strNewPost = "<vaultitem>" & vbCrLf
@@ -472,8 +465,7 @@ Public Class frmMain
         Next
 
         'Display the form
-        Dim result As Integer
-        result = frmSearch.ShowDialog
+        frmSearch.ShowDialog()
 
     End Sub
 
