@@ -45,16 +45,16 @@ Public Class frmAlert
         frmResults.chkNew.Tag = Me.Tag
 
 
-        Dim objCategoryID As String
-        Dim arrCategoryID As String()
-        arrCategoryID = objWebService.GetCategories
+        Dim strCategory As String
+        Dim arrCategories As String()
+        arrCategories = objWebService.GetCategories
 
         'Populate list of categories
         frmResults.lstCategories.Items.Clear()
-        For Each objCategoryID In arrCategoryID
+        For Each strCategory In arrCategories
             ' Empty category names are not added to the list.
-            If objCategoryID <> "" Then
-                frmResults.lstCategories.Items.Add(objCategoryID)
+            If strCategory <> "" Then
+                frmResults.lstCategories.Items.Add(strCategory)
             End If
         Next
 
