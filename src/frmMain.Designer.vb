@@ -10,7 +10,7 @@ Partial Class frmMain
         MyBase.Dispose(disposing)
     End Sub
 
-#Region " Console Setup "
+#Region " Windows Form Designer generated code "
 
     Private components As System.ComponentModel.IContainer
 
