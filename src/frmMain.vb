@@ -115,8 +115,8 @@ Public Class frmMain
     Private Sub GetBanner()
 
         'Get latest banner ad and attach it to PictureBox
-        Dim bc() As Byte = objWebService.GetBanner
-        Dim ms As New IO.MemoryStream(bc)
+        Dim bytBanner() As Byte = objWebService.GetBanner
+        Dim ms As New IO.MemoryStream(bytBanner)
         ' GDI+ reads from the stream while the Bitmap is in use, so the MemoryStream must stay
         ' open for the image's lifetime.
         Dim bitmap As New Bitmap(ms)
