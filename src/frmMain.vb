@@ -288,7 +288,6 @@ Public Class frmMain
         'Create new form
         Dim frmSubmit As New frmSubmit
 
-        'Display the form
         Dim strCategory As String
 
         'First, update our categories
@@ -303,7 +302,7 @@ Public Class frmMain
             If strCategory <> "" Then frmSubmit.lstCategories.Items.Add(strCategory)
         Next
 
-        'The user actually clicked OK on the submission screen
+        'Display the form; go on if the user clicked OK on the submission screen
         If frmSubmit.ShowDialog = DialogResult.OK Then
 
             Dim strNewPost As String
